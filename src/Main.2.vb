@@ -1,26 +1,11 @@
-Module Main
-
-    Structure SymbolData
-        Dim Symbol As String
-        Sub New(ByVal VSymbol As String)
-            Symbol = VSymbol
-        End Sub
-    End Structure
+Partial Module Main
 
     Public Symbols As New ArrayList
-    Public AppPath As String = Nothing
-    Public SymbolNr As Integer
     ''' <summary>
     ''' VB arrays take an upper bound, so ShowData has 11 flags, indices 0 to 10.
     ''' </summary>
     Public Const ShowDataNr As Integer = 10
     Public ShowData(ShowDataNr) As Boolean
-    Public SnapToScreen As Boolean
-    Public Skin As Integer
-    Public TickerStartX, TickerStartY, TickerStartW, TickerStartH As Integer
-    Public OnTop As Boolean
-    Public RefreshType As Integer
-    Public Speed As Integer = 1
 
     Public Sub LoadDefaults()
         Dim s As Main.SymbolData
@@ -80,6 +65,7 @@ Module Main
         INPUT(f, Main.Skin)
         Symbols.Clear()
         For i = 0 To Main.SymbolNr - 1
+            s = New Main.SymbolData
             INPUT(f, s.Symbol)
             If s.Symbol Is Nothing Then GoTo L1
             Symbols.Add(s)

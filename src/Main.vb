@@ -1,4 +1,4 @@
-Module Main
+Partial Module Main
 	Public Const TextPath = ""
 	''' <summary>
 	''' Set at form load to the startup folder with a trailing backslash, so file names are appended
@@ -27,12 +27,7 @@ Module Main
 	Public RefreshType As Integer      ' 0-OFF, 1-2min, 2-5min, 3-10min, 4-30min
 	Public Skin As Integer			    ' 0-Default, 1-Aqua, 2-White, 3-Black, 4-Blue, 5-Green, 6-Slate Gray, 7-Vintage
 	Public Speed As Integer            ' -4 .. 4
-	''' <summary>
-	''' Ten flags, indices 0..9, matching the positions of the items under the Scrolling Data menu.
-	''' </summary>
-	Public ShowData(9) As Boolean
 	Public SymbolNr As Integer
-	Public Symbols As ArrayList
 	Public OnTop As Boolean
 	Public DLOpen As Boolean           ' dialog-box is openned?
 	Public Class SymbolData
@@ -50,90 +45,17 @@ Module Main
 			Shares = New ArrayList
 		End Sub
 
+		Sub New(ByVal VSymbol As String)
+			Me.New()
+			Symbol = VSymbol
+		End Sub
+
 		Class Share
 			Dim PurDate As Date
 			Dim Price As Double
 			Dim Action As String
 		End Class
 	End Class
-
-	''' <summary>
-	''' Reads Stock.sav in exactly the field order SaveSettings writes, so a change to one must be
-	''' mirrored in the other. Only the per-symbol fields below are stored; the Shares list is not.
-	''' </summary>
-	Sub LoadSettings()
-		Dim SettFile, i As Integer
-		Dim Sym As SymbolData
-
-		Try
-			SettFile = FreeFile()
-			FileOpen(SettFile, AppPath + "Stock.sav", OpenMode.Binary, OpenAccess.Read)
-			TickerStartX = FReadInteger(SettFile)
-			TickerStartY = FReadInteger(SettFile)
-			TickerStartW = FReadInteger(SettFile)
-			TickerStartH = FReadInteger(SettFile)
-			SnapToScreen = FReadBoolean(SettFile)
-			RefreshType = FReadInteger(SettFile)
-			Skin = FReadInteger(SettFile)
-			For i = 0 To 9
-				ShowData(i) = FReadBoolean(SettFile)
-			Next
-			SymbolNr = FReadInteger(SettFile)
-			Symbols = New ArrayList
-			For i = 0 To SymbolNr - 1
-				Sym = New SymbolData
-				Sym.Symbol = FReadString(SettFile)
-				Sym.CostBase = FReadDouble(SettFile)
-				Sym.DRP = FReadBoolean(SettFile)
-				Sym.ShareNr = FReadInteger(SettFile)
-				Symbols.Add(Sym)
-			Next
-			FileClose(SettFile)
-		Catch
-			LoadSDataDefault()
-		End Try
-	End Sub
-
-
-	''' <summary>
-	''' Writes SymbolNr entries taken from Symbols, so SymbolNr must not exceed Symbols.Count.
-	''' </summary>
-	Public Sub SaveSettings()
-		Dim SettFile, i As Integer
-		Dim Sym As SymbolData
-
-		SettFile = FreeFile()
-		FileOpen(SettFile, AppPath + "Stock.sav", OpenMode.Binary, OpenAccess.Write)
-		FWriteInteger(SettFile, TickerStartX)
-		FWriteInteger(SettFile, TickerStartY)
-		FWriteInteger(SettFile, TickerStartW)
-		FWriteInteger(SettFile, TickerStartH)
-		FWriteBoolean(SettFile, SnapToScreen)
-		FWriteInteger(SettFile, RefreshType)
-		FWriteInteger(SettFile, Skin)
-		For i = 0 To 9
-			FWriteBoolean(SettFile, ShowData(i))
-		Next
-		FWriteInteger(SettFile, SymbolNr)
-		For i = 0 To SymbolNr - 1
-			Sym = Symbols.Item(i)
-			FWriteString(SettFile, Sym.Symbol)
-			FWriteDouble(SettFile, Sym.CostBase)
-			FWriteBoolean(SettFile, Sym.DRP)
-			FWriteInteger(SettFile, Sym.ShareNr)
-		Next
-		FileClose(SettFile)
-	End Sub
-
-
-
-	Sub LoadSDataDefault()
-		Dim i As Integer
-
-		For i = 0 To 9
-			ShowData(i) = True
-		Next
-	End Sub
 
 	Sub LoadTextData()
 		Dim SettFile, i As Integer

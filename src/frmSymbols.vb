@@ -97,8 +97,8 @@ Public Class frmSymbols
             .txtSymbol.Text = CType(Symbols2.Item(List.SelectedIndex), Main.SymbolData).Symbol
             .ShowDialog(Me)
             If .Accept Then
-                ' SymbolData is a structure, so a new value is stored instead of changing the copy
-                ' held in the list.
+                ' Symbols2 is a shallow copy of the main list, so a new SymbolData is stored
+                ' instead of changing the one both lists hold.
                 Symbols2.Item(List.SelectedIndex) = New Main.SymbolData(.txtSymbol.Text)
                 List.Items.Item(List.SelectedIndex) = .txtSymbol.Text
             End If
