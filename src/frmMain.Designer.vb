@@ -433,7 +433,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.PanelRight)
         Me.Controls.Add(Me.PanelLeft)
         Me.Controls.Add(Me.Marquee)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmMain"
         Me.ShowInTaskbar = False

@@ -345,6 +345,7 @@ ErrHandler:
 		grCache.DrawImage(bmpPic, New Point(Min(CurX - Marquee.Width, CurX - LastSpaceW - picW), CurY))
 
 		grMarquee.DrawImage(bmpCache, New Point(0, 0))
+		grMarquee.Flush()
 	End Sub
 
 	''' <summary>
