@@ -25,6 +25,31 @@ Module Ticker
 		Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
 	End Function
 
+	''' <summary>
+	''' Writes StockTicker.ini through the program's own SaveSettings: the defaults with these
+	''' symbols.
+	''' </summary>
+	Sub SaveIni(ByVal ParamArray symbols() As String)
+		Main.AppPath = Application.StartupPath + "\"
+		LoadDefaults()
+		Main.Symbols.Clear()
+		For Each s As String In symbols
+			Main.Symbols.Add(New Main.SymbolData(s))
+		Next
+		Main.SymbolNr = symbols.Length
+		SaveSettings()
+	End Sub
+
+	''' <summary>
+	''' What the strip is built from: frmMain.Parse of the last reply.
+	''' </summary>
+	Function ParseQuotes(ByVal f As frmMain, Optional ByRef Value() As Double = Nothing, Optional ByRef Names() As String = Nothing) As String()
+		Dim args() As Object = {GetPrivate(f, "Quotes"), Nothing, Nothing}
+		ParseQuotes = CallPrivate(f, "Parse", args)
+		Value = args(1)
+		Names = args(2)
+	End Function
+
 	Function SymbolList() As String()
 		Return Main.Symbols.Cast(Of Main.SymbolData)().Select(Function(s) s.Symbol).ToArray()
 	End Function
