@@ -812,8 +812,8 @@ ErrHandler:
 	Dim StartY As Integer, LastY As Integer, StartH As Integer
 
 	Private Sub PanelUp_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelUp.MouseDown
-		If e.Button = MouseButtons.Right Then Popup.Show(PanelLeft, New Point(e.X, e.Y)) : Exit Sub
-		If e.Button = MouseButtons.Left Then LDrag = True : StartY = Me.Top : LastY = PanelLeft.PointToScreen(New Point(e.X, e.Y)).Y : Exit Sub
+		If e.Button = MouseButtons.Right Then Popup.Show(PanelUp, New Point(e.X, e.Y)) : Exit Sub
+		If e.Button = MouseButtons.Left Then LDrag = True : StartY = Me.Top : LastY = PanelUp.PointToScreen(New Point(e.X, e.Y)).Y : Exit Sub
 	End Sub
 
 	Private Sub PanelUp_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelUp.MouseMove
