@@ -30,7 +30,7 @@ Partial Class frmAbout
         Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnOK.Location = New System.Drawing.Point(168, 30)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(64, 20)
+        Me.btnOK.Size = New System.Drawing.Size(64, 22)
         Me.btnOK.TabIndex = 0
         Me.btnOK.Text = "OK"
         '

@@ -35,7 +35,7 @@ Partial Class frmStock
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Location = New System.Drawing.Point(96, 30)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(64, 20)
+        Me.btnCancel.Size = New System.Drawing.Size(64, 22)
         Me.btnCancel.TabIndex = 2
         Me.btnCancel.Text = "Cancel"
         '
@@ -44,7 +44,7 @@ Partial Class frmStock
         Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnOK.Location = New System.Drawing.Point(168, 30)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(64, 20)
+        Me.btnOK.Size = New System.Drawing.Size(64, 22)
         Me.btnOK.TabIndex = 1
         Me.btnOK.Text = "OK"
         '

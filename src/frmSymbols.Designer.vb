@@ -57,9 +57,9 @@ Partial Class frmSymbols
         'btnDown
         '
         Me.btnDown.Enabled = False
-        Me.btnDown.Location = New System.Drawing.Point(152, 154)
+        Me.btnDown.Location = New System.Drawing.Point(152, 156)
         Me.btnDown.Name = "btnDown"
-        Me.btnDown.Size = New System.Drawing.Size(64, 20)
+        Me.btnDown.Size = New System.Drawing.Size(64, 22)
         Me.btnDown.TabIndex = 5
         Me.btnDown.Text = "Down"
         '
@@ -68,7 +68,7 @@ Partial Class frmSymbols
         Me.btnUp.Enabled = False
         Me.btnUp.Location = New System.Drawing.Point(152, 134)
         Me.btnUp.Name = "btnUp"
-        Me.btnUp.Size = New System.Drawing.Size(64, 20)
+        Me.btnUp.Size = New System.Drawing.Size(64, 22)
         Me.btnUp.TabIndex = 4
         Me.btnUp.Text = "Move Up"
         '
@@ -77,16 +77,16 @@ Partial Class frmSymbols
         Me.btnDelete.Enabled = False
         Me.btnDelete.Location = New System.Drawing.Point(152, 62)
         Me.btnDelete.Name = "btnDelete"
-        Me.btnDelete.Size = New System.Drawing.Size(64, 20)
+        Me.btnDelete.Size = New System.Drawing.Size(64, 22)
         Me.btnDelete.TabIndex = 3
         Me.btnDelete.Text = "Delete"
         '
         'btnEdit
         '
         Me.btnEdit.Enabled = False
-        Me.btnEdit.Location = New System.Drawing.Point(152, 36)
+        Me.btnEdit.Location = New System.Drawing.Point(152, 38)
         Me.btnEdit.Name = "btnEdit"
-        Me.btnEdit.Size = New System.Drawing.Size(64, 20)
+        Me.btnEdit.Size = New System.Drawing.Size(64, 22)
         Me.btnEdit.TabIndex = 2
         Me.btnEdit.Text = "Edit"
         '
@@ -94,7 +94,7 @@ Partial Class frmSymbols
         '
         Me.btnAdd.Location = New System.Drawing.Point(152, 16)
         Me.btnAdd.Name = "btnAdd"
-        Me.btnAdd.Size = New System.Drawing.Size(64, 20)
+        Me.btnAdd.Size = New System.Drawing.Size(64, 22)
         Me.btnAdd.TabIndex = 1
         Me.btnAdd.Text = "Add"
         '
@@ -109,7 +109,7 @@ Partial Class frmSymbols
         '
         Me.btnOk.Location = New System.Drawing.Point(160, 188)
         Me.btnOk.Name = "btnOk"
-        Me.btnOk.Size = New System.Drawing.Size(64, 20)
+        Me.btnOk.Size = New System.Drawing.Size(64, 22)
         Me.btnOk.TabIndex = 6
         Me.btnOk.Text = "OK"
         '
@@ -118,7 +118,7 @@ Partial Class frmSymbols
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Location = New System.Drawing.Point(92, 188)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(64, 20)
+        Me.btnCancel.Size = New System.Drawing.Size(64, 22)
         Me.btnCancel.TabIndex = 7
         Me.btnCancel.Text = "Cancel"
         '
