@@ -50,6 +50,45 @@ Module Ticker
 		Names = args(2)
 	End Function
 
+	''' <summary>
+	''' Answers a modal form of this type from inside its own message loop, once it is shown.
+	''' </summary>
+	Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+		Dim poll As New Timer With {.Interval = 50}
+		AddHandler poll.Tick, Sub()
+								  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+								  If f Is Nothing Then Exit Sub
+								  poll.Dispose()
+								  answer(f)
+							  End Sub
+		poll.Start()
+	End Sub
+
+	''' <summary>
+	''' Called as the popup menu opens: from inside the menu's own loop (which runs no timers), tells
+	''' whether the menu's window is on screen, and closes it.
+	''' </summary>
+	Sub CloseWhenShown(ByVal menu As ContextMenu, ByVal shown As Action(Of Boolean))
+		menu.SourceControl.BeginInvoke(New MethodInvoker(Sub()
+															 Dim window As Control = GetType(Menu).GetField("Wnd", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(menu)
+															 shown(window IsNot Nothing AndAlso window.Visible)
+															 window.Hide()
+														 End Sub))
+	End Sub
+
+	Function Mouse(ByVal x As Integer, ByVal y As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left) As MouseEventArgs
+		Return New MouseEventArgs(button, 1, x, y, 0)
+	End Function
+
+	''' <summary>
+	''' A left-button drag by dx, dy through the control's MouseDown, MouseMove and MouseUp handlers.
+	''' </summary>
+	Sub Drag(ByVal f As frmMain, ByVal control As String, ByVal dx As Integer, ByVal dy As Integer)
+		CallPrivate(f, control & "_MouseDown", Nothing, Mouse(5, 5))
+		CallPrivate(f, control & "_MouseMove", Nothing, Mouse(5 + dx, 5 + dy))
+		CallPrivate(f, control & "_MouseUp", Nothing, Mouse(5 + dx, 5 + dy))
+	End Sub
+
 	Function SymbolList() As String()
 		Return Main.Symbols.Cast(Of Main.SymbolData)().Select(Function(s) s.Symbol).ToArray()
 	End Function
