@@ -94,15 +94,15 @@ Public Class MenuTests
 
 	<Fact>
 	Public Sub AboutShowsAndClosesWithOk()
-		Dim about As frmAbout = Nothing
+		Dim about As frmAbout = Nothing, shown As String = ""
 		WhenShown(Of frmAbout)(Sub(f)
 								   about = f
-								   Assert.NotEqual("", f.lblName.Text)
+								   shown = f.lblName.Text
 								   f.btnOK.PerformClick()
 							   End Sub)
 		Form.mnuAbout.PerformClick()
 
-		Assert.NotNull(about)
+		Assert.Equal("StockTicker 1.0.0", shown)
 		Assert.False(about.Visible)
 	End Sub
 End Class

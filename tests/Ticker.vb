@@ -51,12 +51,13 @@ Module Ticker
 	End Function
 
 	''' <summary>
-	''' Answers a modal form of this type from inside its own message loop, once it is shown.
+	''' Answers a modal form of this type (or of this type name) from inside its own message loop,
+	''' once it is shown.
 	''' </summary>
-	Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+	Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
 		Dim poll As New Timer With {.Interval = 50}
 		AddHandler poll.Tick, Sub()
-								  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+								  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
 								  If f Is Nothing Then Exit Sub
 								  poll.Dispose()
 								  answer(f)
