@@ -5,18 +5,12 @@ Imports Xunit
 
 <Collection("Ticker")>
 Public Class DragTests
-	Implements IDisposable
-
-	Dim Form As frmMain
+	Inherits TickerTest
 
 	Public Sub New()
 		IO.File.Delete(IniFile)
 		Form = LoadMain()
 		Form.Location = New Point(100, 100)
-	End Sub
-
-	Public Sub Dispose() Implements IDisposable.Dispose
-		Form.Dispose()
 	End Sub
 
 	<Fact>

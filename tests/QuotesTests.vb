@@ -4,13 +4,7 @@ Imports Xunit
 
 <Collection("Ticker")>
 Public Class QuotesTests
-	Implements IDisposable
-
-	Dim Form As frmMain
-
-	Public Sub Dispose() Implements IDisposable.Dispose
-		Form.Dispose()
-	End Sub
+	Inherits TickerTest
 
 	<Fact>
 	Public Sub StripHoldsARiseAFallNoChangeAndNoData()

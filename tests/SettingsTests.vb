@@ -8,16 +8,10 @@ Imports Xunit
 
 <Collection("Ticker")>
 Public Class SettingsTests
-	Implements IDisposable
-
-	Dim Form As frmMain
+	Inherits TickerTest
 
 	Public Sub New()
 		Main.AppPath = Application.StartupPath + "\"
-	End Sub
-
-	Public Sub Dispose() Implements IDisposable.Dispose
-		If Form IsNot Nothing Then Form.Dispose()
 	End Sub
 
 	Private Shared Sub XDo(ByVal args As String)

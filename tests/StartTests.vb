@@ -5,13 +5,7 @@ Imports Xunit
 
 <Collection("Ticker")>
 Public Class StartTests
-	Implements IDisposable
-
-	Dim Form As frmMain
-
-	Public Sub Dispose() Implements IDisposable.Dispose
-		Form.Dispose()
-	End Sub
+	Inherits TickerTest
 
 	<Fact>
 	Public Sub StartsWithTheDefaultsWhenNoSettingsFile()

@@ -4,17 +4,11 @@ Imports Xunit
 
 <Collection("Ticker")>
 Public Class SymbolsTests
-	Implements IDisposable
-
-	Dim Form As frmMain
+	Inherits TickerTest
 
 	Public Sub New()
 		IO.File.Delete(IniFile)
 		Form = LoadMain()
-	End Sub
-
-	Public Sub Dispose() Implements IDisposable.Dispose
-		Form.Dispose()
 	End Sub
 
 	''' <summary>

@@ -94,3 +94,16 @@ Module Ticker
 		Return Main.Symbols.Cast(Of Main.SymbolData)().Select(Function(s) s.Symbol).ToArray()
 	End Function
 End Module
+
+''' <summary>
+''' A test of the program's window, disposed after it: closing it would end the process.
+''' </summary>
+Public MustInherit Class TickerTest
+	Implements IDisposable
+
+	Protected Form As frmMain
+
+	Public Sub Dispose() Implements IDisposable.Dispose
+		If Form IsNot Nothing Then Form.Dispose()
+	End Sub
+End Class
