@@ -398,7 +398,7 @@ ErrHandler:
 
 	Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
 
-		System.Diagnostics.Process.Start(AppPath + "Help.chm")
+		Help.ShowHelp(Me, AppPath + "Help.chm")
 
 	End Sub
 

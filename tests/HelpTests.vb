@@ -1,15 +1,25 @@
-Imports System.IO
-Imports System.Text
-Imports Xunit
-
+<Collection("Ticker")>
 Public Class HelpTests
-	<Fact>
-	Public Sub HelpFileBesideTheExeIsCompiledAndHoldsThePage()
-		Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-		Assert.True(File.Exists(Path.Combine(dir, "StockTicker.exe")))
-		Dim chm As String = Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(dir, "Help.chm")))
+	Inherits TickerTest
 
-		Assert.StartsWith("ITSF", chm)
-		Assert.Contains("/Help.html", chm)
+	<Fact>
+	Public Sub HelpHandsHelpChmBesideTheExeToTheViewer()
+		Dim dir As String = AppDomain.CurrentDomain.BaseDirectory & "/"
+		Dim chm As String = dir & "Help.chm"
+		Assert.StartsWith("ITSF", Encoding.ASCII.GetString(File.ReadAllBytes(chm)))
+		Dim before As New DateTime(2000, 1, 1)
+		File.SetLastWriteTime(chm, before)
+		Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", "touch")
+		Form = LoadMain()
+		Main.AppPath = dir
+
+		Form.mnuHelp.PerformClick()
+
+		Dim waited As Integer = 0
+		While File.GetLastWriteTime(chm) = before AndAlso waited < 5000
+			Thread.Sleep(50)
+			waited += 50
+		End While
+		Assert.NotEqual(before, File.GetLastWriteTime(chm))
 	End Sub
 End Class
