@@ -1,8 +1,3 @@
-Imports System.Drawing
-Imports System.Windows.Forms
-Imports StockTicker
-Imports Xunit
-
 <Collection("Ticker")>
 Public Class MenuTests
 	Inherits TickerTest

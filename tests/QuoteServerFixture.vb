@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
-Imports Xunit
-
 ''' <summary>
 ''' Starts the quote server stand-in on a free port of 127.0.0.1 for the test run, and points the
 ''' program's downloads at it, as http_proxy does when the program is started.

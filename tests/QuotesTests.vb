@@ -1,7 +1,3 @@
-Imports System.IO
-Imports StockTicker
-Imports Xunit
-
 <Collection("Ticker")>
 Public Class QuotesTests
 	Inherits TickerTest

@@ -1,11 +1,3 @@
-Imports System.Drawing
-Imports System.IO
-Imports System.Net
-Imports System.Threading
-Imports System.Windows.Forms
-Imports StockTicker
-Imports Xunit
-
 <Collection("Ticker")>
 Public Class SettingsTests
 	Inherits TickerTest

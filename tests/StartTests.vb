@@ -1,8 +1,3 @@
-Imports System.Drawing
-Imports System.IO
-Imports StockTicker
-Imports Xunit
-
 <Collection("Ticker")>
 Public Class StartTests
 	Inherits TickerTest

@@ -1,7 +1,3 @@
-Imports System.Windows.Forms
-Imports StockTicker
-Imports Xunit
-
 <Collection("Ticker")>
 Public Class SymbolsTests
 	Inherits TickerTest

@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports StockTicker
-
 ''' <summary>
 ''' What the tests share: the settings file the program reads beside the test host, frmMain loaded
 ''' as the program loads it, and the form's private members.
@@ -55,7 +50,7 @@ Module Ticker
 	''' once it is shown.
 	''' </summary>
 	Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal typeName As String = Nothing)
-		Dim poll As New Timer With {.Interval = 50}
+		Dim poll As New Windows.Forms.Timer With {.Interval = 50}
 		AddHandler poll.Tick, Sub()
 								  Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
 								  If f Is Nothing Then Exit Sub

@@ -2,13 +2,6 @@
 ' GET http://download.finance.yahoo.com/d/quotes.csv?f=...&s=... on 127.0.0.1 (the program reaches
 ' it through http_proxy) with one CSV line a requested symbol, in the order of f=, from quotes.csv
 ' beside it, read anew at each request. Port: the first argument, 8765 when none.
-Imports System.Globalization
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
-
 Public Module QuoteServer
 
 	Sub Main(ByVal args() As String)
