@@ -10,8 +10,4 @@ Public Class frmAbout
         lblName.Text = Application.ProductName + " " + Application.ProductVersion
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Me.Close()
-    End Sub
-
 End Class
