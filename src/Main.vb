@@ -67,14 +67,14 @@ Partial Module Main
 		DoRead = True
 		i = 0
 		FileOpen(SettFile, AppPath + "Stock.txt", OpenMode.Input, OpenAccess.Read)
-		Do
+		Do While DoRead And Not EOF(SettFile)
 			Sym = New SymbolData
 			Input(SettFile, OldSym)
-			sym.Symbol = Mid(OldSym, 1, 4) + Mid(OldSym, 1, 4) + Mid(OldSym, 1, 4)
-			Symbols.Add(Sym)
+			sym.Symbol = OldSym
+			If OldSym <> "END" Then Symbols.Add(Sym)
 			DoRead = OldSym <> "END"
 			i = 1
-		Loop While DoRead
+		Loop
 		FileClose(SettFile)
 	End Sub
 

@@ -58,6 +58,19 @@ Public Class SettingsTests
 	End Sub
 
 	<Fact>
+	Public Sub TheTextFileGivesItsSymbolsUpToEndOrTheEndOfTheFile()
+		Dim text As String = Path.Combine(Application.StartupPath, "Stock.txt")
+		File.WriteAllText(text, "MSFT" & vbCrLf & "^DJI" & vbCrLf & "END" & vbCrLf & "IBM" & vbCrLf)
+		Main.Symbols.Clear()
+		LoadTextData()
+		Assert.Equal({"MSFT", "^DJI"}, SymbolList())
+
+		File.WriteAllText(text, "ACME" & vbCrLf)
+		LoadTextData()
+		Assert.Equal({"MSFT", "^DJI", "ACME"}, SymbolList())
+	End Sub
+
+	<Fact>
 	Public Sub SaveThenLoadGivesBackEverySetting()
 		Main.OnTop = False
 		Main.SnapToScreen = False
