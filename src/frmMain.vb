@@ -642,6 +642,7 @@ ErrHandler:
                 Dim sd As SymbolData = CType(Symbols.Item(i), SymbolData)
                 .List.Items.Add(sd.Symbol)
 			Next
+			.Accept = False
 			.ShowDialog(Me)
 			If .Accept Then
 				Symbols = CType(.Symbols2.Clone, ArrayList)

@@ -83,6 +83,7 @@ Public Class frmSymbols
         With Me.frmStock
             Dim s As Main.SymbolData
             .txtSymbol.Text = ""
+            .Accept = False
             .ShowDialog(Me)
             If .Accept Then
                 s = New Main.SymbolData(.txtSymbol.Text)
@@ -95,6 +96,7 @@ Public Class frmSymbols
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         With Me.frmStock
             .txtSymbol.Text = CType(Symbols2.Item(List.SelectedIndex), Main.SymbolData).Symbol
+            .Accept = False
             .ShowDialog(Me)
             If .Accept Then
                 ' Symbols2 is a shallow copy of the main list, so a new SymbolData is stored

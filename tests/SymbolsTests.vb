@@ -37,6 +37,21 @@ Public Class SymbolsTests
 
 		Assert.Equal({"ACME", "ZZZZ"}, SymbolList())
 		Assert.Equal({"14.00   0.00   0.00%", Nothing}, ParseQuotes(Form))
+
+		' Shown again and closed by its close box, as is the symbol dialog inside it: nothing is kept.
+		Dim count As Integer
+		WhenShown(Of frmSymbols)(Sub(d)
+									 WhenShown(Of frmStock)(Sub(s) s.Close())
+									 d.btnAdd.PerformClick()
+									 count = d.List.Items.Count
+									 d.List.SelectedIndex = 0
+									 d.btnDelete.PerformClick()
+									 d.Close()
+								 End Sub)
+		Form.mnuSymbols.PerformClick()
+
+		Assert.Equal(2, count)
+		Assert.Equal({"ACME", "ZZZZ"}, SymbolList())
 	End Sub
 
 	<Fact>
