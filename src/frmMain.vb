@@ -250,9 +250,9 @@ ErrHandler:
 		Do
 			x = reader.ReadLine()
 			If x Is Nothing Then Exit Do
-			' Fields are taken by position after a plain comma split. Field 0 is the quoted name,
-			' and field 3 is a quoted "change - percent" pair.
-			BV = x.Split(",")
+			' Fields are taken by position after a split on the commas outside quotes. Field 0 is
+			' the quoted name, and field 3 is a quoted "change - percent" pair.
+			BV = RegularExpressions.Regex.Split(x, ",(?=(?:[^""]*""[^""]*"")*[^""]*$)")
 			x = ""
 			' When field 4 reads N/A, x becomes Nothing and Value gets -1, so the arrays stay
 			' aligned.

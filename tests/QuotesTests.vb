@@ -13,6 +13,11 @@ Public Class QuotesTests
 		Assert.Equal({"Yahoo Inc", "Nasdaq Composite", "Acme Widgets", Nothing}, Names)
 		Assert.Equal({1, -1, 0}, Value.Take(3).Select(Function(v) Math.Sign(v)))
 		Assert.True(GetPrivate(Form, "picW") > Form.Marquee.Width)
+
+		' A comma inside the quoted name is no field separator.
+		Dim args() As Object = {"""Acme, Inc."",14.00,""3:58pm - <b>14.00</b>"",""+0.50 - +3.70%"",13.50,13.90,14.25,13.85,250000", Nothing, Nothing}
+		Assert.Equal({"14.00   +0.50   +3.70%"}, CallPrivate(Form, "Parse", args))
+		Assert.Equal({"Acme, Inc."}, args(2))
 	End Sub
 
 	<Fact>
