@@ -380,7 +380,7 @@ ErrHandler:
 			Dim NewVal As Integer
 			' Each 20 px of horizontal drag changes speed by one step: 10 px right gives 1 and 50
 			' px gives 3. The result is clamped to -4..4.
-			NewVal = Math.Floor((e.X - MDragX + 10) \ 20)
+			NewVal = Math.Floor((e.X - MDragX + 10) / 20)
 			If NewVal < -4 Then NewVal = -4
 			If NewVal > 4 Then NewVal = 4
 			Speed = NewVal
