@@ -112,7 +112,9 @@ ErrHandler:
 		' gives 20.
 		Marquee.Font = New Font(Marquee.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), Marquee.Font.Style)
 		lblCaption.Font = New Font(lblCaption.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), lblCaption.Font.Style)
-		Size = lblCaption.CreateGraphics.MeasureString("LS", lblCaption.Font)
+		Dim grCaption As Graphics = lblCaption.CreateGraphics
+		Size = grCaption.MeasureString("LS", lblCaption.Font)
+		grCaption.Dispose()
 		lblCaption.Width = Size.Width + Size.Width
 		lblCaption.Height = Size.Height
 		PanelCaption.Width = Size.Width
@@ -142,7 +144,9 @@ ErrHandler:
 		Yd = Marquee.Height / 21
 		Marquee.Font = New Font(Marquee.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), Marquee.Font.Style)
 		lblCaption.Font = New Font(lblCaption.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), lblCaption.Font.Style)
-		TextSize = lblCaption.CreateGraphics.MeasureString("LS", lblCaption.Font)
+		Dim grCaption As Graphics = lblCaption.CreateGraphics
+		TextSize = grCaption.MeasureString("LS", lblCaption.Font)
+		grCaption.Dispose()
 		lblCaption.Width = TextSize.Width + TextSize.Width
 		lblCaption.Height = TextSize.Height
 		PanelCaption.Width = TextSize.Width
