@@ -246,68 +246,68 @@ ErrHandler:
 		Dim reader As New StringReader(Data)
 		Dim a As New ArrayList
 		Dim i, j, Pos As Integer
-		Dim BV() As String, vDr2 As String, vDm1 As String
+		Dim Fields() As String, Separator As String, Change As String
 		Dim x As String
-		Dim Value1, Value2 As New ArrayList
+		Dim Value1 As New ArrayList
 		Dim Names1 As New ArrayList
-		vDm1 = ""
+		Change = ""
 		Do
 			x = reader.ReadLine()
 			If x Is Nothing Then Exit Do
 			' Fields are taken by position after a split on the commas outside quotes. Field 0 is
 			' the quoted name, and field 3 is a quoted "change - percent" pair.
-			BV = RegularExpressions.Regex.Split(x, ",(?=(?:[^""]*""[^""]*"")*[^""]*$)")
+			Fields = RegularExpressions.Regex.Split(x, ",(?=(?:[^""]*""[^""]*"")*[^""]*$)")
 			x = ""
 			' When field 4 reads N/A, x becomes Nothing and Value gets -1, so the arrays stay
 			' aligned.
-			If BV(4) = "N/A" Then
+			If Fields(4) = "N/A" Then
 				x = Nothing
 				Value1.Add(-1)
 				Names1.Add(Nothing)
 			Else
 				' Strips the surrounding quotes from the name.
-				Names1.Add(BV(0).Substring(1, BV(0).Length - 2))
+				Names1.Add(Fields(0).Substring(1, Fields(0).Length - 2))
 				For j = 0 To 9
 					' The change is parsed whatever ShowData says, since the colour and sign need
 					' it. Searching for "-" from index 2 skips a leading minus. For "+0.25 -
 					' +1.2%" in quotes, the dash is at 7 and Substring(1, 5) gives +0.25.
 					If j = 3 Then
-						vDm1 = BV(3).Substring(1, BV(3).IndexOf("-", 2) - 2)
-						Value1.Add(CDbl(vDm1))
+						Change = Fields(3).Substring(1, Fields(3).IndexOf("-", 2) - 2)
+						Value1.Add(CDbl(Change))
 					End If
 					' j follows the Scrolling Data menu positions. j = 0 (name) is drawn
 					' separately in UpdateMarquee.
 					If ShowData(j) Then
 						' Three spaces separate the shown figures, with none before the first.
 						If x = "" Then
-							vDr2 = ""
+							Separator = ""
 						Else
-							vDr2 = "   "
+							Separator = "   "
 						End If
 						Select Case j
 							Case 1
-								x += vDr2 + BV(1)
+								x += Separator + Fields(1)
 							Case 2
-								x += vDr2 + BV(2).Substring(1, BV(2).IndexOf("-", 2) - 2)
+								x += Separator + Fields(2).Substring(1, Fields(2).IndexOf("-", 2) - 2)
 							Case 3
-								x += vDr2 + vDm1
+								x += Separator + Change
 							Case 4
 								' For the same example Pos is 9, and dropping the closing quote
 								' leaves +1.2%.
-								Pos = BV(3).IndexOf("-", 2) + 2
-								x += vDr2 + BV(3).Substring(Pos, BV(3).Length - Pos - 1)
+								Pos = Fields(3).IndexOf("-", 2) + 2
+								x += Separator + Fields(3).Substring(Pos, Fields(3).Length - Pos - 1)
 							Case 5
-								x += vDr2 + "c:" + BV(4)
+								x += Separator + "c:" + Fields(4)
 							Case 6
-								x += vDr2 + "o:" + BV(5)
+								x += Separator + "o:" + Fields(5)
 							Case 7
-								x += vDr2 + "h:" + BV(6)
+								x += Separator + "h:" + Fields(6)
 							Case 8
-								x += vDr2 + "l:" + BV(7)
+								x += Separator + "l:" + Fields(7)
 							Case 9
 								' Volume is shown with group separators: 1234567 becomes 1,234,567
 								' in the current culture.
-								x += vDr2 + "v:" + (CLng(BV(8))).ToString("N0")
+								x += Separator + "v:" + CLng(Fields(8)).ToString("N0")
 						End Select
 					End If
 				Next
