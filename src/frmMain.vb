@@ -106,19 +106,19 @@ ErrHandler:
 	''' Same caption sizing as the start of UpdateMarquee, without parsing quotes. It is used at
 	''' load, before any data exists.
 	''' </summary>
-	Private Sub UpdateMarquee1()
-		Dim Size As SizeF
+	Private Sub UpdateCaption()
+		Dim TextSize As SizeF
 		' Font size is Height*10/21 points: the 21 px design height gives 10, and a 42 px marquee
 		' gives 20.
 		Marquee.Font = New Font(Marquee.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), Marquee.Font.Style)
 		lblCaption.Font = New Font(lblCaption.Font.FontFamily, CSng(Marquee.Height - 11 * Marquee.Height / 21), lblCaption.Font.Style)
 		Dim grCaption As Graphics = lblCaption.CreateGraphics
-		Size = grCaption.MeasureString("LS", lblCaption.Font)
+		TextSize = grCaption.MeasureString("LS", lblCaption.Font)
 		grCaption.Dispose()
-		lblCaption.Width = Size.Width + Size.Width
-		lblCaption.Height = Size.Height
-		PanelCaption.Width = Size.Width
-		PanelCaption.Height = Size.Height
+		lblCaption.Width = TextSize.Width + TextSize.Width
+		lblCaption.Height = TextSize.Height
+		PanelCaption.Width = TextSize.Width
+		PanelCaption.Height = TextSize.Height
 		lblCaption.Left = 0
 		PanelCaption.Refresh()
 		lblCaption.Refresh()
@@ -927,7 +927,7 @@ ErrHandler:
 			SDataItems(i) = mnuScrollData.MenuItems(i)
 		Next
 
-		UpdateMarquee1()
+		UpdateCaption()
 
 		' The window is shown before the blocking download so it appears at once.
 		Me.Show()
