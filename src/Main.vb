@@ -58,22 +58,20 @@ Partial Module Main
 	End Class
 
 	Sub LoadTextData()
-		Dim SettFile, i As Integer
+		Dim SettFile As Integer
 		Dim Sym As SymbolData
 		Dim OldSym As String
 		Dim DoRead As Boolean
 
 		SettFile = FreeFile()
 		DoRead = True
-		i = 0
 		FileOpen(SettFile, AppPath + "Stock.txt", OpenMode.Input, OpenAccess.Read)
 		Do While DoRead And Not EOF(SettFile)
 			Sym = New SymbolData
 			Input(SettFile, OldSym)
-			sym.Symbol = OldSym
+			Sym.Symbol = OldSym
 			If OldSym <> "END" Then Symbols.Add(Sym)
 			DoRead = OldSym <> "END"
-			i = 1
 		Loop
 		FileClose(SettFile)
 	End Sub

@@ -190,7 +190,7 @@ ErrHandler:
 			If qArray(i) Is Nothing Then
 				' Failed to receive data
 				b.Color = ColNA
-				grPic.DrawString(Symbols(i).symbol, Marquee.Font, b, LastX, 0)
+				grPic.DrawString(Symbols(i).Symbol, Marquee.Font, b, LastX, 0)
 				LastX += grMarquee.MeasureString(Symbols(i).Symbol, Marquee.Font).Width + SignX
 			Else
 				' The sign of the parsed change picks the colour for above zero, zero and below
