@@ -71,7 +71,7 @@ Public Class frmMain
 	Private Sub GetQuotes()
 		Dim wc As New WebClient
 		Dim Stock As String
-		Dim i As Integer, nQuotes As Boolean, s As SymbolData
+		Dim i As Integer, nQuotes As Boolean
 
 		On Error GoTo ErrHandler
 
